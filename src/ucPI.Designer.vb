@@ -319,7 +319,7 @@ Partial Class ucPI
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.Controls.Add(Me.tlpWebItems)
-        Me.Name = "ucPI"
+        MyBase.Name = "ucPI"
         Me.Size = New System.Drawing.Size(418, 244)
         Me.tlpWebItems.ResumeLayout(False)
         Me.tlpWebItems.PerformLayout()
