@@ -6,7 +6,6 @@ Imports J2BasePI
 Module Program
 
     Private ReadOnly sAppDir As String = AppDomain.CurrentDomain.BaseDirectory
-    Private sXmlFile As String = Nothing
 
     <STAThread()>
     Sub Main(ByVal args As String())
@@ -40,7 +39,7 @@ Module Program
         oPlugin.PluginInitialized()
 
         If args.Length > 0 Then
-            sXmlFile = IO.Path.GetFullPath(args(0))
+            Dim sXmlFile As String = IO.Path.GetFullPath(args(0))
             If IO.File.Exists(sXmlFile) Then oWebData.WebData = IO.File.ReadAllText(sXmlFile)
             AddHandler oWebData.WebDataChanged, Sub() IO.File.WriteAllText(sXmlFile, oWebData.WebData)
         End If

@@ -23,9 +23,9 @@ Public Class ucColoursDisplay
         MyBase.OnPaint(e)
         Dim x As Integer = 0
         Dim iSize As Integer = ClientSize.Height - 1
-        For Each sColour As String In (_HTMLColours & "").Split(","c)
-            If Regex.IsMatch(sColour.Trim(), "^#[0-9a-fA-F]{6}$") Then
-                Using oBrush As New SolidBrush(ColorTranslator.FromHtml(sColour.Trim()))
+        For Each sColour As String In (_HTMLColours & "").Split(","c).Select(Function(s) s.Trim())
+            If Regex.IsMatch(sColour, "^#[0-9a-fA-F]{6}$") Then
+                Using oBrush As New SolidBrush(ColorTranslator.FromHtml(sColour))
                     e.Graphics.FillRectangle(oBrush, x, 0, iSize, iSize)
                 End Using
                 e.Graphics.DrawRectangle(Pens.Black, x, 0, iSize, iSize)
