@@ -38,7 +38,7 @@ Imports J2
             Return xml.ToString()
         End Get
         Set(value As String)
-            'If the value is IDENTICAL then skip update!
+            'If the value is IDENTICAL to what the controls hold then skip update!
             If Not (_LastValue & "").Equals(value & "") Then
                 ' Loading the controls below fires their TextChanged handlers. This flag stops
                 ' those from raising WebDataChanged. The Finally block always clears it, even
@@ -240,7 +240,13 @@ Imports J2
     End Sub
 
     Private Sub OverridePluginDataFromXMLClipboard()
-        WebData = My.Computer.Clipboard.GetText
+        ' Clipboard text that is not XML is reported and leaves the data as it is.
+        Try
+            WebData = XElement.Parse(My.Computer.Clipboard.GetText).ToString()
+        Catch ex As Exception
+            MsgBox("Unable to extract data from WebData!" & Environment.NewLine & Environment.NewLine & ex.GetFullErrorMessage(True))
+            Exit Sub
+        End Try
         ' The setter keeps WebDataChanged quiet, so this call raises it once the clipboard data is
         ' in place.
         SpecsChanged()
@@ -277,6 +283,7 @@ Imports J2
         ' Items are always copied into _SpecCollection, but the change event is held back while
         ' WebData is being loaded.
         If Not _UpdatingWebData Then
+            _LastValue = WebData
             RaiseEvent WebDataChanged(Me, EventArgs.Empty)
         End If
     End Sub
@@ -313,6 +320,7 @@ Imports J2
     ''' </summary>
     Private Sub WebDataValueChanged(sender As Object, e As EventArgs) Handles spnSPNo.TextChanged, txtURL.TextChanged, txtColours.TextChanged, txtSpecialOffer.TextChanged, txtDateTo.TextChanged, txtDateFrom.TextChanged
         If Not _UpdatingWebData Then
+            _LastValue = WebData
             RaiseEvent WebDataChanged(Me, EventArgs.Empty)
         End If
     End Sub

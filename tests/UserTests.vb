@@ -21,13 +21,15 @@ Public Class UserTests
     End Sub
 
     <Fact>
-    Public Sub WebData_LoadRaisesNoChange_AndAnIdenticalValueIsNotLoadedTwice()
+    Public Sub WebData_LoadRaisesNoChange_AndWhatTheControlsHoldIsNotLoadedAgain()
         Using oHost As New PluginHost()
             oHost.Plugin.WebData = PluginHost.Sample.ToString()
             Assert.Equal(0, oHost.Changes)
-            oHost.Type("txtURL", "http://example.com/other")
+            Dim txtURL As TextBox = oHost.Type("txtURL", "http://example.com/other ")
+            oHost.Plugin.WebData = oHost.Plugin.WebData
+            Assert.Equal("http://example.com/other ", txtURL.Text)
             oHost.Plugin.WebData = PluginHost.Sample.ToString()
-            Assert.Equal("http://example.com/other", oHost.Find(Of TextBox)("txtURL").Text)
+            Assert.Equal("http://example.com/item", txtURL.Text)
         End Using
     End Sub
 
