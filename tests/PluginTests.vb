@@ -2,7 +2,7 @@ Imports CC_WebData_PI
 Imports J2BasePI
 Imports Xunit
 
-''' <summary>Jobs 1 to 5: what the host reads from and hands to the plug-in.</summary>
+''' <summary>What the host reads from and hands to the plug-in.</summary>
 Public Class PluginTests
 
     <Fact>

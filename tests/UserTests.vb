@@ -3,7 +3,7 @@ Imports CC_WebData_PI
 Imports J2BasePI
 Imports Xunit
 
-''' <summary>Jobs 6 to 11: what a user does on the shown control, and the rules they rest on.</summary>
+''' <summary>What a user does on the shown control, and the rules it rests on.</summary>
 Public Class UserTests
 
     <Fact>
